@@ -137,6 +137,8 @@ Friend Class frmMain
         LoadCurDirectories("\")
     End Sub
     Private Function GetName(ByVal path As String) As String
+        ' The file system may join names with its own separator ("/" under Mono): read it as "\".
+        path = path.Replace(System.IO.Path.DirectorySeparatorChar, "\")
         Dim i As Integer = path.LastIndexOf("\")
         If curpath = "\" Then Return Mid(path, i + 2, path.Length - i)
         Return Mid(path, i + 1, path.Length - i)
