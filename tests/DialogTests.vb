@@ -24,15 +24,18 @@ Public Class DialogTests
         Return dialog.File
     End Function
 
-    ' The folders' list when top, else the files' list, sorted.
-    Private Function Names(ByVal form As Form, ByVal top As Boolean) As String()
+    ' The folders' list when top, else the files' list.
+    Private Function Items(ByVal form As Form, ByVal top As Boolean) As IEnumerable(Of ListViewItem)
         Dim lists = form.Controls.OfType(Of ListView).OrderBy(Function(l) l.Top).ToArray()
-        Return lists(If(top, 0, 1)).Items.Cast(Of ListViewItem).Select(Function(i) i.Text).OrderBy(Function(s) s).ToArray()
+        Return lists(If(top, 0, 1)).Items.Cast(Of ListViewItem)
+    End Function
+
+    Private Function Names(ByVal form As Form, ByVal top As Boolean) As String()
+        Return Items(form, top).Select(Function(i) i.Text).OrderBy(Function(s) s).ToArray()
     End Function
 
     Private Sub Pick(ByVal form As Form, ByVal top As Boolean, ByVal name As String)
-        Dim lists = form.Controls.OfType(Of ListView).OrderBy(Function(l) l.Top).ToArray()
-        lists(If(top, 0, 1)).Items.Cast(Of ListViewItem).First(Function(i) i.Text = name).Selected = True
+        Items(form, top).First(Function(i) i.Text = name).Selected = True
     End Sub
 
     Private Sub Click(ByVal form As Form, ByVal text As String)
