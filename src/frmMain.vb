@@ -50,8 +50,11 @@ Friend Class frmMain
                 ITM(i).ImageIndex = 0
                 lvDirectory.Items.Add(ITM(i))
             Next
-        Catch e As System.IO.DirectoryNotFoundException
-            ' Do nothing
+        Catch e As System.Exception When TypeOf e Is System.IO.DirectoryNotFoundException OrElse TypeOf e Is System.UnauthorizedAccessException
+            ' The folder is gone, for example a removed storage card, or may not be read: list its
+            ' parent instead.
+            LoadLastDirectory()
+            Exit Sub
         End Try
         lblFile.Text = curpath
         LoadCurFiles(path)

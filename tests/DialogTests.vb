@@ -71,6 +71,10 @@ Public Class DialogTests
                 Enter(form, t & "\a")
                 Assert.Equal({"\b"}, Names(form, True))
                 Assert.Equal({"\v.txt.bak", "\x.txt", "\y.log"}, Names(form, False))
+                ' A folder removed after it was listed: picking it lists its parent again.
+                IO.Directory.Delete(IO.Path.Combine(tree, "a", "b"))
+                Pick(form, True, "\b")
+                Assert.Empty(Names(form, True))
                 Pick(form, False, "\x.txt")
                 Click(form, "Select")
             End Sub))
