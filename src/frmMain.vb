@@ -73,11 +73,12 @@ Friend Class frmMain
             ITM(i) = New ListViewItem
             ITM(i).Text = GetName(files(i))
             ITM(i).ImageIndex = 1
-            ' The filter is compared with the text between the first and second dot, without a dot
-            ' of its own: "a.txt" matches "txt", and "a.b.txt" is tested against "b".
+            ' The filter, trimmed and in any letter case, is compared with the text between the
+            ' first and second dot, without a dot of its own: "a.TXT" matches "txt", and "a.b.txt"
+            ' is tested against "b".
             If mFilter.Trim <> "" Then
                 Dim tmp() As String = ITM(i).Text.Split(".")
-                If tmp.Length > 1 AndAlso tmp(1) = mFilter Then lvFile.Items.Add(ITM(i))
+                If tmp.Length > 1 AndAlso LCase(tmp(1)) = LCase(mFilter.Trim) Then lvFile.Items.Add(ITM(i))
             Else
                 lvFile.Items.Add(ITM(i))
             End If

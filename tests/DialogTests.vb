@@ -102,11 +102,11 @@ Public Class DialogTests
 
     <Fact>
     Public Sub FilterListsFilesWhoseTextAfterTheFirstDotMatchesAndBlankListsAll()
-        For Each pattern In {"txt", " "}
+        For Each pattern In {"TXT ", " "}
             Open(pattern,
                 Sub(form)
                     Enter(form, t & "\a")
-                    Assert.Equal(If(pattern = "txt", {"\v.txt.bak", "\x.txt"}, {"\v.txt.bak", "\x.txt", "\y.log"}), Names(form, False))
+                    Assert.Equal(If(pattern = "TXT ", {"\v.txt.bak", "\x.txt"}, {"\v.txt.bak", "\x.txt", "\y.log"}), Names(form, False))
                     Click(form, "Cancel")
                 End Sub)
         Next
