@@ -57,6 +57,8 @@ Public Class FileOpenEx
         f.ShowDialog()
         ' Read after the modal dialog closes, from the label that its buttons set.
         mFile = f.lblFile.Text.Trim
+        ' A form shown modally is not disposed when it closes.
+        f.Dispose()
     End Sub
     Public Sub About()
         MsgBox("FileOpenEx Created By J. Doe 4/09/2006. ©2006 J Doe." & vbCrLf & "Requires donation if used in commercial or shareware applications" & vbCrLf & "http://www.apps.example")
